@@ -1531,6 +1531,40 @@ ErrHandler:
         Return -1
     End Function
 
+    Private Const SQL_INIT_WAIT As Integer = 3   'Timer cycles of database initialization wait
+
+    ''' <summary>
+    ''' Drives everything after start: a requested restart counts down and asks the worker, a
+    ''' completed one runs StartMain again; after the initialization wait the table is checked
+    ''' (the table wizard when it is missing and not created automatically); else, while
+    ''' conversion is on, the watched folder goes to the worker.
+    ''' </summary>
+    Private Sub tmrChkCSV_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrChkCSV.Tick
+        If mRestartSQLApp = 1 Then
+            mCountdown -= 1
+            If mCountdown <= 0 Then mSQLWorker.Activate_Restart()
+        ElseIf mRestartSQLApp = 3 Then
+            mRestartSQLApp = 0
+            mSQLTimer_active = False
+            StartMain()
+        ElseIf mSQLTimer_active = True Then
+            mSQLTmrWait += 1
+            If mSQLTmrWait < SQL_INIT_WAIT Then Exit Sub
+            mSQLTimer_active = False
+            If mSQL_setting.tblCreate = False AndAlso Check_SQL_Tbl() = 2 Then
+                CSV_tableCol_create(mOPE_setting.CSV_path)
+                mOPE_setting.CSV_Col = CSV_tblname
+                Update_SQLCol_XML(CSV_tblname)
+                frmTblWizard.Show()
+            Else
+                OnEvent_SQLTimer()
+                If mStartConvert = True Then Select_tblCol()
+            End If
+        ElseIf mStartConvert = True Then
+            CSV_Exporting()
+        End If
+    End Sub
+
 #End Region
 
 

@@ -49,6 +49,13 @@ Module mod_general
 	Public mSaveCol As Boolean = False
 	Public mColChanged As Boolean = False
 
+	'Editions as Get_SoftwareVersion sets EditionType
+	Public Enum eSQLEditionTypes
+		sqletFree = 0	'LITE
+		sqletPro = 1
+		sqletEval = 2	'disabled
+	End Enum
+
 	Public EditionType As Integer = -1
 	'Record the upgraded license type
 	Public LicType As Integer = 0
