@@ -66,9 +66,14 @@ Friend Module TestSupport
     End Function
     Private mProgram As frmSQLConverter
 
-    ''' <summary>Disposes the main window and its tray icon, on whichever thread.</summary>
+    ''' <summary>
+    ''' Disposes the main window. Its tray icon is hidden first: under Mono a disposed icon still
+    ''' shown is removed again by its finalizer, which fails once the X connection is gone.
+    ''' </summary>
     Public Sub Close_Program()
-        If mProgram IsNot Nothing Then mProgram.Dispose()
+        If mProgram Is Nothing Then Exit Sub
+        mProgram.n_Icon.Visible = False
+        mProgram.Dispose()
         mProgram = Nothing
     End Sub
 
