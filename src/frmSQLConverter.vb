@@ -1536,8 +1536,9 @@ ErrHandler:
     ''' <summary>
     ''' Drives everything after start: a requested restart counts down and asks the worker, a
     ''' completed one runs StartMain again; after the initialization wait the table is checked
-    ''' (the table wizard when it is missing and not created automatically); else, while
-    ''' conversion is on, the watched folder goes to the worker.
+    ''' (the table wizard when it is missing and not created automatically) and, once conversion is
+    ''' on, the worker gets its column list and Stop is offered; else, while conversion is on, the
+    ''' watched folder goes to the worker.
     ''' </summary>
     Private Sub tmrChkCSV_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tmrChkCSV.Tick
         If mRestartSQLApp = 1 Then
@@ -1558,7 +1559,10 @@ ErrHandler:
                 frmTblWizard.Show()
             Else
                 OnEvent_SQLTimer()
-                If mStartConvert = True Then Select_tblCol()
+                If mStartConvert = True Then
+                    Select_tblCol()
+                    mnuStop.Enabled = True
+                End If
             End If
         ElseIf mStartConvert = True Then
             CSV_Exporting()

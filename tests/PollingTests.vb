@@ -30,6 +30,7 @@ Public Class PollingTests
         Tick(form, 3)
         Assert.Equal("Running - Privinor SQL 1.90", form.n_Icon.Text)
         Assert.True(form.mStartConvert)
+        Assert.True(form.mnuStop.Enabled)
 
         Put_CSV("a.csv", "Tagname,Value,Qualities,Timestamp|T1,1.5,192,2026-12-15 10:00:00|T2,2,0,")
         Tick(form)
