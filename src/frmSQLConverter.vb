@@ -465,6 +465,7 @@ ExitSeq:
             mnuConfiguration.Enabled = False
             mnuSQLTool.Enabled = False
             mnuUpgrade.Enabled = False
+            Dispose_Obj()
             MsgBox("Unable to start Privinor SQL. This software product is disabled." & vbCrLf & vbCrLf & "Please contact Brightline Software for assistance.", MsgBoxStyle.Information, "Privinor SQL message")
             End
         ElseIf EditionType = 1 Then
