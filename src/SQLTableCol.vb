@@ -87,11 +87,9 @@ Public Class SQLTableCol
         ' for SQL Express
         If DbType = 0 Then
             For i = 0 To SQLExpress_DataType.Length - 1
-                ' Matching is by containment, not equality: a type passes if its text occurs
-                ' anywhere in a list entry, so "int" is found in "int" and also in "bigint". For
-                ' sized types only the name before "(" is compared, and the size is left to
-                ' ColumnArray_Analysis.
-                If InStr(SQLExpress_DataType(i).ToLower, sTypeTmp.ToLower) > 0 Then
+                ' The name must equal a list entry's name before "(", so "int" passes and "in"
+                ' does not. For sized types the size is left to ColumnArray_Analysis.
+                If Split(SQLExpress_DataType(i).ToLower, "(")(0) = sTypeTmp.ToLower Then
                     Is_DataType_Ok = 1
                     Exit Function
                 End If
@@ -249,9 +247,9 @@ PROC_ERR:
                 ' convert s3 = "10" to integer
                 i3 = CType(Int(s3), Integer)
 
-                ' Scale may be 0 to 100 and precision 1 to 100, so the default decimal(18,0)
-                ' passes.
-                If ((i < 0) Or (i > 100)) Or ((i3 <= 0) Or (i3 > 100)) Then
+                ' Scale may be 0 to 100 and precision 1 to 100, with the scale at most the
+                ' precision, so the default decimal(18,0) passes.
+                If ((i < 0) Or (i > 100)) Or ((i3 <= 0) Or (i3 > 100)) Or (i > i3) Then
                     ColumnArray_Analysis = -6
                     Exit Function
                 End If
@@ -366,7 +364,7 @@ PROC_ERR:
         AllowNullTemp = False
         MoveUp = 0
         ' sanity check
-        If i > mSQLColMAX Or i > MemoryUsed Or i <= 0 Then Exit Function
+        If i > mSQLColMAX Or i >= MemoryUsed Or i <= 0 Then Exit Function
         If mDataTypeFail Then
             MoveUp = -2
             Exit Function
@@ -472,12 +470,11 @@ PROC_ERR:
         ' still OK to release one new col
         ' Mem Used + 1  will get a correct column index var.
         mSQLMemCounter = MemoryUsed
-        '
-        ReDim Preserve SQLTblColSetting(mSQLMemCounter + 1)
 
         ' MaxSQLCol is the highest usable index, not a count. With 9, indexes 0 to 9 hold ten
         ' columns and the eleventh add returns 2.
         If mSQLMemCounter <= mSQLColMAX Then
+            ReDim Preserve SQLTblColSetting(mSQLMemCounter + 1)
             ' check if the index still in screen,
             ' if < 0 means that the Sql table column number had been reduced by user
             ' if more = this column not exist, so untouch the memory use
@@ -492,14 +489,13 @@ PROC_ERR:
             mSQLTblEmpty = False
             Add_SQLCol = 1
         Else
-            ' The column is not stored here, but the array has already grown, so MemoryUsed still
-            ' rises by one.
+            ' The column is not stored and the array keeps its length, so MemoryUsed stays.
             mSQLTblEmpty = False
             Add_SQLCol = 2
         End If
-        ' reset the value and return memory used count = bound + 1
-        mSQLMemCounter = 0
+        ' return memory used count = bound, and keep it for SQLColEmpty
         MemoryUsed = SQLTblColSetting.Length - 1
+        mSQLMemCounter = MemoryUsed
         mBusy = False
 
         Exit Function
@@ -530,10 +526,10 @@ PROC_ERR:
         i2 = MemoryUsed
 
         For i = 0 To i2 - 1
-            ' VB And evaluates both sides, so every row below MemoryUsed needs a Name that is not
-            ' Nothing, even when disabled; otherwise the lookup lands in PROC_ERR and returns -1.
-            ' Names are compared without case, so "ID" and "id" are the same column.
-            If (SQLTbl_temp(i).Enable And SQLTbl_temp(i).Name.ToLower = ColumnName.ToLower) Then
+            ' AndAlso skips the name of a disabled row, which may be Nothing (a gap in the
+            ' configured column tags). Names are compared without case, so "ID" and "id" are the
+            ' same column.
+            If (SQLTbl_temp(i).Enable AndAlso SQLTbl_temp(i).Name.ToLower = ColumnName.ToLower) Then
                 Is_SQL_Col_Existed = i
                 Exit For
             End If
@@ -582,6 +578,7 @@ PROC_ERR:
         ElseIf (i >= 0 AndAlso SQLTblColSetting(i).Enable = True And SQLTblColSetting(i).Name = i2) Then
             If DeleteCol_Refresh_memory(i, mSQLMemCounter) = 1 Then
                 MemoryUsed = SQLTblColSetting.Length - 1
+                mSQLMemCounter = MemoryUsed
                 Delete_SQLCol = 1
             End If
         End If
@@ -649,7 +646,7 @@ PROC_ERR:
 
         mBusy = True
         i = Is_DataType_Ok(ColumnDataType, mDBType)
-        If i <> 1 Then
+        If i <> 1 OrElse ColumnArray_Analysis(ColumnDataType) <> 1 Then
             Edit_SQLCol = -3
             mBusy = False
             Exit Function

@@ -24,6 +24,7 @@ Public Class ColumnEditorTests
         Assert.Equal(-4, mEngine.Add_SQLCol("Note", "varchar(200)", True, mMem))
         Assert.Equal({"Tagname", "Value"}, Names())
         Assert.False(SQLTblColSetting(1).AllowNulls)
+        Assert.False(mEngine.SQLColEmpty)
     End Sub
 
     <Fact>
@@ -34,6 +35,8 @@ Public Class ColumnEditorTests
         Assert.Equal(1, mEngine.Add_SQLCol("B", "int", True, mMem))
         Assert.Equal(2, mEngine.Add_SQLCol("C", "int", True, mMem))
         Assert.Equal({"A", "B"}, Names())
+        ' The refused column takes no slot.
+        Assert.Equal(2, mMem)
     End Sub
 
     <Fact>
@@ -57,5 +60,10 @@ Public Class ColumnEditorTests
         Assert.Equal({"C", "A"}, Names())
         Assert.Equal(2, mMem)
         Assert.Equal(1, mEngine.Add_SQLCol("B2", "int", True, mMem))
+        For Each i As Integer In {0, 0, 0}
+            Assert.Equal(1, mEngine.Delete_SQLCol(i, mMem))
+        Next
+        Assert.True(mEngine.SQLColEmpty)
     End Sub
+
 End Class
