@@ -254,8 +254,9 @@ ErrHandler:
         End If
 
 ' There is no Exit Sub before this label. Every path that reaches the end runs this block, which
-' re-enables the inputs and clears the name.
+' re-enables the inputs and clears the name, and tells of an error that jumped here.
 ErrHandler:
+        If Err.Number <> 0 Then MsgBox("Failed to add the new SQL column !", MsgBoxStyle.Critical, "Privinor SQL " & Application.ProductVersion)
         'enable buttons
         txtColName.Enabled = True
         cmbDataType.Enabled = True
@@ -284,9 +285,8 @@ ErrHandler:
 
         'execute command
         Dim readstatus As Integer = 0
-        ' The list position is passed as the column position. The two line up only while every
-        ' slot before it is enabled.
-        readstatus = mSQLCOLEngine.Delete_SQLCol(lstColAdd.SelectedIndex, mSQLMemIndex)
+        ' The list shows only enabled slots, so its position is turned into the column position.
+        readstatus = mSQLCOLEngine.Delete_SQLCol(Col_Index(lstColAdd.SelectedIndex), mSQLMemIndex)
 
         If readstatus = 1 Then
             Dim sqlraw As Integer = 0
@@ -309,6 +309,7 @@ ErrHandler:
         End If
 
 ErrHandler:
+        If Err.Number <> 0 Then MsgBox("Failed to delete SQL column !", MsgBoxStyle.Critical, "Privinor SQL " & Application.ProductVersion)
         'enable buttons
         txtColName.Enabled = True
         cmbDataType.Enabled = True
@@ -335,7 +336,7 @@ ErrHandler:
         cmdDelete.Enabled = False
 
         'And processing edit command
-        lstIdx = lstColAdd.SelectedIndex
+        lstIdx = Col_Index(lstColAdd.SelectedIndex)
         readstatus = mSQLCOLEngine.Edit_SQLCol(lstIdx, cmbDataType.Text, chkNull.Checked, txtColName.Text, mSQLMemIndex)
 
         If readstatus = 1 Then
@@ -377,8 +378,7 @@ ErrHandler:
     End Sub
 
     ''' <summary>
-    ''' Copies the selected entry into the inputs so Edit starts from the stored values. The list
-    ''' position is used directly as the array index.
+    ''' Copies the selected entry into the inputs so Edit starts from the stored values.
     ''' </summary>
     Private Sub lstColAdd_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstColAdd.MouseDown
         If lstColAdd.Items.Count > 0 Then
@@ -387,9 +387,9 @@ ErrHandler:
             End If
 
             If lstColAdd.GetSelected(lstColAdd.SelectedIndex) = True Then
-                txtColName.Text = SQLTblColSetting(lstColAdd.SelectedIndex).Name
-                cmbDataType.Text = SQLTblColSetting(lstColAdd.SelectedIndex).DataType
-                chkNull.Checked = SQLTblColSetting(lstColAdd.SelectedIndex).AllowNulls
+                txtColName.Text = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).Name
+                cmbDataType.Text = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).DataType
+                chkNull.Checked = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).AllowNulls
             Else
                 cmdDelete.Enabled = False
                 cmdEdit.Enabled = False
@@ -398,6 +398,21 @@ ErrHandler:
             End If
         End If
     End Sub
+
+    ''' <summary>
+    ''' The array position of a list row: the list shows the enabled slots in array order, so a
+    ''' disabled slot before the row moves it further down the array.
+    ''' </summary>
+    Private Function Col_Index(ByVal ListIndex As Integer) As Integer
+        Dim sqlraw As Integer
+        For sqlraw = 0 To SQLTblColSetting.Length - 1
+            If SQLTblColSetting(sqlraw).Enable = True Then
+                If ListIndex = 0 Then Return sqlraw
+                ListIndex -= 1
+            End If
+        Next sqlraw
+        Return -1
+    End Function
 
     ''' <summary>
     ''' Up and Down are enabled only here. They follow the list selection each time the mouse moves
@@ -433,7 +448,7 @@ ErrHandler:
         cmdDelete.Enabled = False
 
         Dim setsts As Integer = 0
-        setsts = mSQLCOLEngine.MoveUp(slctInd, mSQLMemIndex)
+        setsts = mSQLCOLEngine.MoveUp(Col_Index(slctInd), mSQLMemIndex)
 
         If setsts = 1 Then
             'Refresh another time
@@ -486,7 +501,7 @@ ErrHandler:
         cmdDelete.Enabled = False
 
         Dim setsts As Integer = 0
-        setsts = mSQLCOLEngine.MoveDown(slctInd, mSQLMemIndex)
+        setsts = mSQLCOLEngine.MoveDown(Col_Index(slctInd), mSQLMemIndex)
 
         If setsts = 1 Then
             'Refresh another time

@@ -66,4 +66,42 @@ Public Class ColumnEditorTests
         Assert.True(mEngine.SQLColEmpty)
     End Sub
 
+    ''' <summary>
+    ''' A user's click on a list row.
+    ''' </summary>
+    Private Sub Click_Row(ByVal List As ListBox, ByVal Row As Integer)
+        Dim place = List.GetItemRectangle(Row)
+        Dim args As New MouseEventArgs(MouseButtons.Left, 1, place.X + 5, place.Y + place.Height \ 2, 0)
+        For Each handler As String In {"OnMouseDown", "OnMouseMove"}
+            GetType(Control).GetMethod(handler, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(List, {args})
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub From_Configuration_Edits_The_Configured_Columns_Past_A_Gap()
+        ' Column tags 0, 2 and 3: the configuration leaves slot 1 free.
+        Write_Config("db", "tbl", True, "csv", "bck")
+        Dim doc As New Xml.XmlDocument
+        doc.Load(ConfigFile)
+        doc.DocumentElement("ColInfo").RemoveChild(doc.DocumentElement("ColInfo")("ColTag1"))
+        doc.Save(ConfigFile)
+        mSaveCol = False
+        Dim setting As frmSetting = Global.Privinor.My.MyProject.Forms.frmSetting
+        Try
+            setting.Show()
+            setting.txtDBtable.Text = "tbl2"
+            Answering(DialogResult.Yes, AddressOf setting.cmdColCreate.PerformClick)
+            Dim editor As frmAddCol = Application.OpenForms.OfType(Of frmAddCol)().Single()
+            Assert.Equal(3, editor.lstColAdd.Items.Count)
+
+            Click_Row(editor.lstColAdd, 1)
+            Assert.Equal("Qualities", editor.txtColName.Text)
+            Assert.Equal("int", editor.cmbDataType.Text)
+            Assert.Equal({"Do you want to delete the SQL column now ?"}, Answering(DialogResult.Yes, AddressOf editor.cmdDelete.PerformClick))
+            Assert.Equal({"Tagname", "Timestamp"}, Names())
+            editor.Close()
+        Finally
+            setting.Dispose()
+        End Try
+    End Sub
 End Class

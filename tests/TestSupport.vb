@@ -84,6 +84,26 @@ Friend Module TestSupport
         Next
     End Sub
 
+    ''' <summary>
+    ''' Runs Action and answers each message box it shows with Answer, as a user clicks it;
+    ''' returns their texts in order.
+    ''' </summary>
+    Public Function Answering(ByVal Answer As DialogResult, ByVal Action As Action) As List(Of String)
+        Dim shown As New List(Of String)
+        Using clicker As New Timer With {.Interval = 50}
+            AddHandler clicker.Tick,
+                Sub()
+                    For Each box As Form In Application.OpenForms.OfType(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" And f.DialogResult = DialogResult.None).ToArray()
+                        shown.Add(box.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(box))
+                        box.DialogResult = Answer
+                    Next
+                End Sub
+            clicker.Start()
+            Action()
+        End Using
+        Return shown
+    End Function
+
     Public Function Wait_For(ByVal Condition As Func(Of Boolean)) As Boolean
         Dim limit As Date = Now.AddSeconds(20)
         Do Until Condition() Or Now > limit
