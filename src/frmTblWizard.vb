@@ -25,8 +25,9 @@ Public Class frmTblWizard
 
         'chk SQL table columns
         If txtTableStr.Text = "" Then
-            MsgBox("The SQL table column is empty ! " & Chr(13) & vbLf & 16 & "SQL table column example: " & _
+            MsgBox("The SQL table column is empty ! " & Chr(13) & vbLf & "SQL table column example: " & _
                    "Name, Address, Telephone", MsgBoxStyle.Exclamation, "Privinor SQL error")
+            Exit Sub
         Else
             ' The saved column setting is only replaced by a non-empty entry.
             mSQL_setting.SQL_table_columns = txtTableStr.Text
@@ -66,13 +67,13 @@ Public Class frmTblWizard
     End Sub
 
     Private Sub Chk_entry()
-        ' An empty box is shown green as a required entry. The table name box is disabled as soon
-        ' as it holds any text.
+        ' An empty box is shown green as a required entry. The table name box is disabled while it
+        ' holds the configured table name.
         If txtTablename.Text.Length < 1 Then
             txtTablename.Enabled = True
             txtTablename.BackColor = Color.LightGreen
         Else
-            txtTablename.Enabled = False
+            txtTablename.Enabled = (txtTablename.Text <> mSQL_setting.SQL_tablename)
             txtTablename.BackColor = Color.White
         End If
 

@@ -82,6 +82,11 @@ Public Class PollingTests
         Dim wizard As frmTblWizard = Application.OpenForms.OfType(Of frmTblWizard)().Single()
         Assert.Equal("Name,City", wizard.txtTableStr.Text)
         Assert.Equal("Wizard", wizard.txtTablename.Text)
+        ' An empty column box is refused and makes no table.
+        wizard.txtTableStr.Text = ""
+        Assert.StartsWith("The SQL table column is empty", Answering(DialogResult.OK, AddressOf wizard.cmdOK.PerformClick).Single())
+        Assert.Equal(0L, Query("information_schema", "SELECT COUNT(*) FROM TABLES WHERE TABLE_SCHEMA='" & DB & "'"))
+        wizard.txtTableStr.Text = "Name,City"
         wizard.cmdOK.PerformClick()
         Assert.Equal({"Name", "City"}, Query("information_schema", "SELECT GROUP_CONCAT(COLUMN_NAME ORDER BY ORDINAL_POSITION) FROM COLUMNS WHERE TABLE_SCHEMA='" & DB & "'").ToString().Split(","c))
         Assert.True(form.mnuStart.Enabled)
