@@ -344,7 +344,7 @@ ErrHandler:
     ''' </summary>
     Public Sub Show_TaskIcon_message(ByRef mIcon As NotifyIcon, ByVal datamessages As String, ByVal mIconType As Integer, ByVal mIcontime As Integer)
         On Error GoTo ErrHandler
-        Dim TasIcon As New NotifyIcon
+        Dim TasIcon As NotifyIcon
         TasIcon = mIcon
         TasIcon.BalloonTipIcon = mIconType
         TasIcon.BalloonTipText = datamessages
@@ -506,7 +506,8 @@ ExitSeq:
         ' going on.
         If mSQLWorker.Backup_directory <> "" Then
             If Directory.Exists(mSQLWorker.Backup_directory) = False Then
-                Directory.CreateDirectory(mSQLWorker.Backup_directory)
+                ' A folder that can't be made (no such drive, no right) ends in the message below.
+                Try : Directory.CreateDirectory(mSQLWorker.Backup_directory) : Catch : End Try
                 If Directory.Exists(mSQLWorker.Backup_directory) = False Then
                     Show_TaskIcon_message(n_Icon, "  Failed to create the CSV file backup folder...", 3, 10)
                     mnuRestart.Enabled = True
@@ -1037,9 +1038,11 @@ ErrHandler:
         If File.Exists(Iconfile) = False Then Exit Sub
 
         'change icon
-        Dim ico As Icon
+        Dim ico As Icon, oldIco As Icon = mIconHnd.Icon
         ico = New Icon(Iconfile)
         mIconHnd.Icon = ico
+        ' the replaced icon's handle is released
+        If oldIco IsNot Nothing Then oldIco.Dispose()
 
         'reset memory
 ExitSeq:

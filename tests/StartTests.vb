@@ -24,6 +24,16 @@ Public Class StartTests
             ' with the plain version.
             Assert.Equal("Offline - Privinor SQL 1.90", form.n_Icon.Text)
             Assert.False(form.mSQLTimer_active)
+
+            ' A backup folder that can't be made: the message, Restart, and no polling.
+            Close_Program()
+            Dim blocker As String = Path.Combine(New_Folder("start"), "file")
+            File.WriteAllText(blocker, "")
+            Write_Config("privinor_start", "Readings", True, New_Folder("start-csv"), Path.Combine(blocker, "bck"))
+            form = Start_Program()
+            Assert.Equal("  Failed to create the CSV file backup folder...", form.n_Icon.BalloonTipText)
+            Assert.True(form.mnuRestart.Enabled)
+            Assert.False(form.mSQLTimer_active)
         Finally
             Close_Program()
         End Try
