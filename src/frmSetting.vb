@@ -452,6 +452,8 @@ L0:
                     If xmlsetting.Insert_ColumnInfo(SQLTblCol, "") <> 1 Then
                         MsgBox("Failed to update the SQL columns information !", MsgBoxStyle.Critical, "RalsaLia " & mProductversion)
                     End If
+                Else
+                    MsgBox("Failed to update the SQL columns information !", MsgBoxStyle.Critical, "RalsaLia " & mProductversion)
                 End If
                 mColChanged = False
             End If
