@@ -387,9 +387,10 @@ ErrHandler:
             End If
 
             If lstColAdd.GetSelected(lstColAdd.SelectedIndex) = True Then
-                txtColName.Text = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).Name
-                cmbDataType.Text = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).DataType
-                chkNull.Checked = SQLTblColSetting(Col_Index(lstColAdd.SelectedIndex)).AllowNulls
+                Dim colIdx As Integer = Col_Index(lstColAdd.SelectedIndex)
+                txtColName.Text = SQLTblColSetting(colIdx).Name
+                cmbDataType.Text = SQLTblColSetting(colIdx).DataType
+                chkNull.Checked = SQLTblColSetting(colIdx).AllowNulls
             Else
                 cmdDelete.Enabled = False
                 cmdEdit.Enabled = False
