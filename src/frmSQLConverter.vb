@@ -895,7 +895,7 @@ ErrHandler:
         mnuConfiguration.Checked = True
     End Sub
 
-    Private Sub xxxSQL_Engine_restart_finished(ByVal rstCode As Integer) Handles mSQLWorker.SQL_engine_restart_completed
+    Private Sub SQL_Engine_restart_finished(ByVal rstCode As Integer) Handles mSQLWorker.SQL_engine_restart_completed
         ' Restart result from the worker: 400 done, 0 failed, -1 error; other codes are ignored.
         ' On failure mRestartSQLApp stays at 1.
         If rstCode = 400 Then
