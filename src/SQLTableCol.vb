@@ -548,7 +548,7 @@ PROC_ERR:
     Public Function Delete_SQLCol(ByVal ColumnIndex As Integer, ByRef MemoryUsed As Integer) As Integer
         On Error GoTo PROC_ERR
         Dim i As Integer = 0
-        Dim i2 As String = ""
+        Dim ColName As String = ""
         Delete_SQLCol = 0
 
         If ColumnIndex < 0 Then
@@ -561,7 +561,7 @@ PROC_ERR:
 
         mBusy = True
         If SQLTblColSetting(ColumnIndex).Enable And SQLTblColSetting(ColumnIndex).Name <> "" Then
-            i2 = SQLTblColSetting(ColumnIndex).Name
+            ColName = SQLTblColSetting(ColumnIndex).Name
         Else
             mBusy = False
             Exit Function
@@ -569,13 +569,13 @@ PROC_ERR:
 
 
         mSQLMemCounter = MemoryUsed
-        i = Is_SQL_Col_Existed(i2, mSQLMemCounter, SQLTblColSetting)
+        i = Is_SQL_Col_Existed(ColName, mSQLMemCounter, SQLTblColSetting)
 
         If i = -2 Or i = -1 Then
             mBusy = False
             Exit Function
 
-        ElseIf (i >= 0 AndAlso SQLTblColSetting(i).Enable = True And SQLTblColSetting(i).Name = i2) Then
+        ElseIf (i >= 0 AndAlso SQLTblColSetting(i).Enable = True And SQLTblColSetting(i).Name = ColName) Then
             If DeleteCol_Refresh_memory(i, mSQLMemCounter) = 1 Then
                 MemoryUsed = SQLTblColSetting.Length - 1
                 mSQLMemCounter = MemoryUsed

@@ -32,7 +32,7 @@ Partial Class frmSQLConverter
         Me.mnuRestart = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuConfiguration = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExitToolStripMenuItem = New System.Windows.Forms.ToolStripSeparator()
+        Me.ToolStripSeparator8 = New System.Windows.Forms.ToolStripSeparator()
         Me.mnuSQLTool = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuIco_ViewSQLTblCol = New System.Windows.Forms.ToolStripMenuItem()
         Me.mnuIco_SQLConn = New System.Windows.Forms.ToolStripMenuItem()
@@ -66,7 +66,7 @@ Partial Class frmSQLConverter
         '
         'conMenu
         '
-        Me.conMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStart, Me.mnuStop, Me.mnuRestart, Me.ToolStripSeparator1, Me.mnuConfiguration, Me.ExitToolStripMenuItem, Me.mnuSQLTool, Me.ToolStripSeparator5, Me.ShowInfoToolStripMenuItem, Me.ToolStripSeparator2, Me.mnuExit})
+        Me.conMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.mnuStart, Me.mnuStop, Me.mnuRestart, Me.ToolStripSeparator1, Me.mnuConfiguration, Me.ToolStripSeparator8, Me.mnuSQLTool, Me.ToolStripSeparator5, Me.ShowInfoToolStripMenuItem, Me.ToolStripSeparator2, Me.mnuExit})
         Me.conMenu.Name = "conMenu"
         Me.conMenu.Size = New System.Drawing.Size(138, 182)
         Me.conMenu.Text = "Menu"
@@ -119,10 +119,10 @@ Partial Class frmSQLConverter
         Me.mnuConfiguration.Text = "Configuration"
         Me.mnuConfiguration.ToolTipText = "Configure the operation and database"
         '
-        'ExitToolStripMenuItem
+        'ToolStripSeparator8
         '
-        Me.ExitToolStripMenuItem.Name = "ExitToolStripMenuItem"
-        Me.ExitToolStripMenuItem.Size = New System.Drawing.Size(134, 6)
+        Me.ToolStripSeparator8.Name = "ToolStripSeparator8"
+        Me.ToolStripSeparator8.Size = New System.Drawing.Size(134, 6)
         '
         'mnuSQLTool
         '
@@ -259,7 +259,7 @@ Partial Class frmSQLConverter
     Friend WithEvents n_Icon As System.Windows.Forms.NotifyIcon
     Friend WithEvents conMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents ShowInfoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents mnuConfiguration As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator

@@ -810,16 +810,16 @@ ErrHandler:
         InitializeComponent()
 
         'Clean memory
-        Dim XY As New SQLTableCol
-        XY.MaxSQLCol = MAX_SQLTBLCOL
-        If XY.ClearData(SQLTblMemory, SQLTblCol) = 1 Then
+        Dim mSQLColEngine As New SQLTableCol
+        mSQLColEngine.MaxSQLCol = MAX_SQLTBLCOL
+        If mSQLColEngine.ClearData(SQLTblMemory, SQLTblCol) = 1 Then
             StartMain()
         Else
             MsgBox("Internal error during clearing memory. Unable to start Privinor SQL Engine !" & vbCr & vbCr & _
                     "Contact Brightline Software for assistance.", MsgBoxStyle.Critical, "Privinor SQL " & Application.ProductVersion)
         End If
 
-        XY = Nothing
+        mSQLColEngine = Nothing
 
     End Sub
 

@@ -374,14 +374,14 @@ L0:
     End Function
     Private Sub cmdApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdApply.Click
         Dim Ans As MsgBoxResult, xmlsetting As XML_engine
-        Dim opencreate As Integer, createdb As Integer, checkCode As Integer
+        Dim createtbl As Integer, createdb As Integer, checkCode As Integer
         Const c_sqlChange As Integer = 1
         Const c_opeChange As Integer = 2
         Const c_sqlauthChange As Integer = 3
 
         xmlsetting = New XML_engine(Application.StartupPath & "\SQLgen.xml")
         'checking value in here
-        opencreate = 0 : createdb = 0 : checkCode = 0
+        createtbl = 0 : createdb = 0 : checkCode = 0
         ' Tab indexes follow the order the pages were added: 0 database and table, 1 SQL server, 2
         ' CSV setting.
         checkCode = Check_parameter()
@@ -404,9 +404,9 @@ L0:
             End If
             ' The XML file stores the check boxes as 1/0.
             If chkTblCreate.Checked = True Then
-                opencreate = 1
+                createtbl = 1
             Else
-                opencreate = 0
+                createtbl = 0
             End If
             If chkDBCreate.Checked = True Then
                 createdb = 1
@@ -442,7 +442,7 @@ L0:
             If xmlsetting.Update_data("SQL", "ServerName", txtSQLName.Text) <> 1 Or xmlsetting.Update_data("SQL", "ServerUser", txtSQLUser.Text) <> 1 _
                     Or xmlsetting.Update_data("SQL", "UserPsw", txtSQLPassword.Text) <> 1 Or xmlsetting.Update_data("SQL", "ServerType", mSQLType) <> 1 _
                 Or xmlsetting.Update_data("database", "DBpath", txtDBpath.Text) <> 1 Or xmlsetting.Update_data("database", "Tablename", txtDBtable.Text) <> 1 _
-                Or xmlsetting.Update_data("database", "TblColName", txtTblCol.Text) <> 1 Or xmlsetting.Update_data("database", "TblCreate", opencreate) <> 1 _
+                Or xmlsetting.Update_data("database", "TblColName", txtTblCol.Text) <> 1 Or xmlsetting.Update_data("database", "TblCreate", createtbl) <> 1 _
                 Or xmlsetting.Update_data("database", "DBcreate", createdb) <> 1 Or xmlsetting.Update_data("operation", "CSVpath", txtCSVpath.Text) <> 1 _
                 Or xmlsetting.Update_data("operation", "Backupfolder", txtBackupFolder.Text) <> 1 _
                 Or xmlsetting.Update_data("operation", "CSVoption", mCSVoption) <> 1 Then
@@ -589,7 +589,7 @@ L0:
     End Sub
 
     Private Sub cmdtestDB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdtestDB.Click
-        Dim XmlErrorCode As Integer
+        Dim ConnectCode As Integer
         ' If no type button is checked, ServerType keeps its default 0 and is tested as SQL
         ' Express.
         Dim ServerType As Integer
@@ -601,11 +601,11 @@ L0:
         ElseIf rdSQLExpress.Checked = True Then
             ServerType = 0
         End If
-        XmlErrorCode = 0
-        XmlErrorCode = Validate_SQLServer_Connect(txtSQLName.Text, txtSQLUser.Text, txtSQLPassword.Text, _
+        ConnectCode = 0
+        ConnectCode = Validate_SQLServer_Connect(txtSQLName.Text, txtSQLUser.Text, txtSQLPassword.Text, _
                             ServerType, txtDBpath.Text, txtDBtable.Text)
         'check the connection result
-        If XmlErrorCode = 1 Then
+        If ConnectCode = 1 Then
             MsgBox("SQL server connection is working properly.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "RalsaLia " & Application.ProductVersion)
         Else
             Beep()
