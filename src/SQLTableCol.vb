@@ -511,7 +511,6 @@ PROC_ERR:
     Private Function Is_SQL_Col_Existed(ByVal ColumnName As String, ByRef MemoryUsed As Integer, ByRef SQLTbl_temp As Array) As Integer
         On Error GoTo PROC_ERR
         Dim i As Integer = 0
-        Dim i2 As Integer = 0
         Is_SQL_Col_Existed = -2
         ' sanity check
         If ColumnName = "" Then Exit Function
@@ -523,9 +522,8 @@ PROC_ERR:
         ' not exist
         Is_SQL_Col_Existed = -3
         mBusy = True
-        i2 = MemoryUsed
 
-        For i = 0 To i2 - 1
+        For i = 0 To MemoryUsed - 1
             ' AndAlso skips the name of a disabled row, which may be Nothing (a gap in the
             ' configured column tags). Names are compared without case, so "ID" and "id" are the
             ' same column.
@@ -597,7 +595,6 @@ PROC_ERR:
     Private Function DeleteCol_Refresh_memory(ByVal StartMemIndex As Integer, ByVal MemoryUsed As Integer) As Integer
         ' this is used when delete any col
         On Error GoTo PROC_ERR
-        Dim i2 As Integer = MemoryUsed
         Dim i As Integer = 0
         DeleteCol_Refresh_memory = 0
         ' sanity check, this will be taken care by ColDelete Function
@@ -610,7 +607,7 @@ PROC_ERR:
         ' Example: columns A, B, C with MemoryUsed 3 and index 3 spare. Deleting index 1 copies C
         ' into 1 and leaves 2 as is, since 3 is disabled. Index 2 is then cleared and the array
         ' shrinks to bound 2, so Delete_SQLCol sets MemoryUsed to 2 with A, C and a spare.
-        For i = StartMemIndex To i2 - 1
+        For i = StartMemIndex To MemoryUsed - 1
             If SQLTblColSetting(i + 1).Enable Then
                 SQLTblColSetting(i).AllowNulls = SQLTblColSetting(i + 1).AllowNulls
                 SQLTblColSetting(i).DataType = SQLTblColSetting(i + 1).DataType
@@ -620,11 +617,11 @@ PROC_ERR:
             End If
         Next i
 
-        SQLTblColSetting(i2 - 1).AllowNulls = False
-        SQLTblColSetting(i2 - 1).DataType = ""
-        SQLTblColSetting(i2 - 1).Enable = False
-        SQLTblColSetting(i2 - 1).Name = ""
-        ReDim Preserve SQLTblColSetting(i2 - 1)
+        SQLTblColSetting(MemoryUsed - 1).AllowNulls = False
+        SQLTblColSetting(MemoryUsed - 1).DataType = ""
+        SQLTblColSetting(MemoryUsed - 1).Enable = False
+        SQLTblColSetting(MemoryUsed - 1).Name = ""
+        ReDim Preserve SQLTblColSetting(MemoryUsed - 1)
         DeleteCol_Refresh_memory = 1
         Exit Function
 PROC_ERR:

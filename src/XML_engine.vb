@@ -28,7 +28,6 @@ Public Class XML_engine
         Dim xmlNode As XmlNode
         Dim xmlChildNode As XmlNode
         Dim mSubChildNode As XmlNode
-        Dim FoundNode As Integer
         Dim SQLColCounter As Integer = 0
         Dim FoundtheNode As Boolean = False
         Dim mTag As String = ""
@@ -40,8 +39,6 @@ Public Class XML_engine
         ' loading.
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(mXMLfile)
-
-        FoundNode = 0
 
         For Each xmlNode In xmlDoc.DocumentElement.ChildNodes
             ' Section names match case-insensitively and only the first matching section is read;
@@ -131,15 +128,12 @@ Exit_Read_SQLCol_data:
 
         Dim xmlNode As XmlNode 'the listing node
         Dim xmlChildNode As XmlNode 'the child listing
-        Dim FoundNode As Integer 'the total no of listing inside a node (with child node)
         Dim ElementCounter As Integer = 0 'the child element counter in each listing
         Dim FoundtheNode As Boolean = False 'indicate the find node is found
         Dim xmlDoc As New XmlDocument
 
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(mXMLfile)
-
-        FoundNode = 0
 
         For Each xmlNode In xmlDoc.DocumentElement.ChildNodes
             If xmlNode.LocalName.ToLower = NodeRead.ToLower And Not FoundtheNode = True Then
@@ -177,15 +171,12 @@ Exit_Read_data:
 
         Dim xmlNode As XmlNode 'the listing node
         Dim xmlChildNode As XmlNode 'the child listing
-        Dim FoundNode As Integer 'the total no of listing inside a node (with child node)
         Dim ElementCounter As Integer = 0 'the child element counter in each listing
         Dim FoundtheElement As Boolean = False 'indicate the find node is found
         Dim xmlDoc As New XmlDocument
 
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(mXMLfile)
-
-        FoundNode = 0
 
         For Each xmlNode In xmlDoc.DocumentElement.ChildNodes
             If xmlNode.LocalName.ToLower = NodeUpdate.ToLower Then 'look for the main node
@@ -450,14 +441,13 @@ Exit_Insert_data:
         Dim xmlDoc As New XmlDocument
         Dim ColElementLoop As Integer
         Dim xmlAddComment As XmlComment
-        Dim mComment As String = tagComment
 
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(mXMLfile)
 
         xmlColumnCreateElement = xmlDoc.CreateElement("ColInfo")
 
-        If Not mComment = "" Then 'if comment is not blank
+        If Not tagComment = "" Then 'if comment is not blank
             xmlAddComment = xmlDoc.CreateComment(tagComment)
             xmlDoc.DocumentElement.AppendChild(xmlAddComment)
         End If
@@ -516,14 +506,10 @@ Exit_Insert_data:
         If Not IO.File.Exists(mXMLfile) Or NodeToDelete = "" Then Return 0
 
         Dim xmlNode As XmlNode 'the listing node
-        Dim FoundNode As Integer 'the total no of listing inside a node (with child node)
-        Dim ElementCounter As Integer = 0 'the child element counter in each listing
         Dim xmlDoc As New XmlDocument
 
         xmlDoc.XmlResolver = Nothing
         xmlDoc.Load(mXMLfile)
-
-        FoundNode = 0
 
         For Each xmlNode In xmlDoc.DocumentElement.ChildNodes
             If xmlNode.LocalName.ToLower = NodeToDelete.ToLower Then 'look for the main node

@@ -344,11 +344,9 @@ ErrHandler:
     ''' </summary>
     Public Sub Show_TaskIcon_message(ByRef mIcon As NotifyIcon, ByVal datamessages As String, ByVal mIconType As Integer, ByVal mIcontime As Integer)
         On Error GoTo ErrHandler
-        Dim TasIcon As NotifyIcon
-        TasIcon = mIcon
-        TasIcon.BalloonTipIcon = mIconType
-        TasIcon.BalloonTipText = datamessages
-        TasIcon.ShowBalloonTip(mIcontime)
+        mIcon.BalloonTipIcon = mIconType
+        mIcon.BalloonTipText = datamessages
+        mIcon.ShowBalloonTip(mIcontime)
 
         Exit Sub
 ErrHandler:
@@ -614,7 +612,6 @@ ExitSeq:
     Public Function Check_SQL_Tbl() As Integer
 
         On Error GoTo ErrHandler
-        Dim k_status As Integer = 0
 
         If Test_SQLTable_Exist() <> 1 Then
             Show_TaskIcon_message(n_Icon, "SQL table does not exist !", 3, 50)
@@ -628,7 +625,6 @@ ErrHandler:
 
     'Sep-ed by "," each table cololumn, ending by ")"
     Private Function GetTableColumn(ByVal mColStr As String, ByRef mColName() As String) As Integer
-        Dim mCol As String = mColStr
         Dim mCommaLoc() As String
         Dim mTagPos As Integer = 0
         Dim k_status As Integer = 0
@@ -639,7 +635,7 @@ ErrHandler:
         End If
 
         'Earse end bracket (if any)
-        mCommaLoc = mCol.Split(","c)
+        mCommaLoc = mColStr.Split(","c)
         While mTagPos < mCommaLoc.Length
             If mCommaLoc(mTagPos).ToLower = "values" Then
                 mCommaLoc(mTagPos) = Mid(mCommaLoc(mTagPos), 1, Len(mCommaLoc(mTagPos)) - 1)
@@ -919,11 +915,9 @@ ErrHandler:
     ''' </summary>
     Private Sub CSV_Exporting()
         On Error GoTo ErrHandler
-        Dim mDBChk As Boolean = mSQLWorker.DB_connected
-        Dim mDir As String = mSQLWorker.OPCLog_directory
 
         'Check database connection
-        If mDBChk = False Then
+        If mSQLWorker.DB_connected = False Then
             ''stop conversion 
             mStartConvert = False
             mnuStart.Enabled = True
@@ -938,9 +932,9 @@ ErrHandler:
         'if new csv logfile is detected, do convert
 
         'Check directory
-        If Directory.Exists(mDir) = False Then Exit Sub
+        If Directory.Exists(mSQLWorker.OPCLog_directory) = False Then Exit Sub
         'Check file
-        If Directory.GetFiles(mDir).Length < 1 Then Exit Sub
+        If Directory.GetFiles(mSQLWorker.OPCLog_directory).Length < 1 Then Exit Sub
 
         'Start the SQL engine
         mStartConvert = False
@@ -1009,11 +1003,10 @@ ErrHandler:
         ' Returns only the first line of the file, or "" for a missing or empty file or on error.
         On Error GoTo ErrHandler
         Dim mHdr As String = ""
-        Dim mFile As String = filename
-        If File.Exists(mFile) = False Then Return mHdr
+        If File.Exists(filename) = False Then Return mHdr
         'Open file
         Dim oFile As StreamReader
-        oFile = File.OpenText(mFile)
+        oFile = File.OpenText(filename)
         Do While oFile.EndOfStream = False
             mHdr = oFile.ReadLine()
             Exit Do
@@ -1376,11 +1369,10 @@ ErrHandler:
 
     Private USER_MANUAL = Application.StartupPath & "\PrivinorSQL1910_UM_E.pdf" 'Privinor user manual
     Private Sub mnuUserManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuUserManual.Click
-        Dim mFile As String = USER_MANUAL
-        If Not File.Exists(mFile) Then
+        If Not File.Exists(USER_MANUAL) Then
             MsgBox("Failed to open the Privinor SQL user manual.", MsgBoxStyle.Critical, "Privinor SQL " & mProductversion)
         Else
-            OpenURL(mFile)
+            OpenURL(USER_MANUAL)
         End If
     End Sub
 
@@ -1453,9 +1445,8 @@ ErrHandler:
         ElseIf mWarnType = 2 Then
             'Calculation of the max sql query in percentage
             Dim maxT As Long = (StatisticCount / SQLTransactionMax) * 100
-            Dim mWarnstr As String = maxT & "%"
 
-            Show_TaskIcon_message(n_Icon, "Warning: The data conversion has reached to " & mWarnstr & " usage...", 2, 50)
+            Show_TaskIcon_message(n_Icon, "Warning: The data conversion has reached to " & maxT & "% usage...", 2, 50)
 
         End If
 
@@ -1501,7 +1492,6 @@ ErrHandler:
         On Error GoTo ErrHandler
 
         Dim oAns As MsgBoxResult
-        Dim mResult As Integer = 0
 
         oAns = MsgBox("Do you want to restart Flatadata SQL engine now ? ", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, "Restart Flatadata SQL")
         If oAns = MsgBoxResult.No Then

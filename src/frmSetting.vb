@@ -100,7 +100,6 @@ Public Class frmSetting
         'build the SQL column table from the XML column data
         On Error GoTo L0
 
-        Dim tmpstr As String = ""
         Dim SQLTblIndex As Integer = 0 'SQL column index
         Dim subset As Integer = 0
         Dim NodeCount As Integer = 1
@@ -259,7 +258,7 @@ L0:
     ''' </summary>
     Private Function Show_Browser(ByVal title As String, ByVal filterstring As String) As String
         On Error GoTo L0
-        Dim result As MsgBoxResult, tmpstr As String = "", initpath As String
+        Dim result As MsgBoxResult, initpath As String
 
         If My.Computer.FileSystem.DirectoryExists("C:\") Then
             initpath = "C:\"
@@ -275,7 +274,7 @@ L0:
                 Return dial_DB.FileName
             End If
         End If
-        Return tmpstr
+        Return ""
 L0:
         Return ""
     End Function
@@ -285,24 +284,17 @@ L0:
     ''' </summary>
     Private Function Get_Folder(ByVal title As String) As String
         On Error GoTo L0
-        Dim result As MsgBoxResult, initpath As String = ""
-        Dim tmpstr As String = ""
+        Dim result As MsgBoxResult
 
-        If My.Computer.FileSystem.DirectoryExists("C:\") Then
-            initpath = "C:\"
-        Else
-            initpath = Application.StartupPath
-        End If
         fldBrowser.Description = title
         fldBrowser.SelectedPath = ""
         result = fldBrowser.ShowDialog
         If result = MsgBoxResult.Ok Then
-            tmpstr = fldBrowser.SelectedPath
-            Return tmpstr
+            Return fldBrowser.SelectedPath
         ElseIf result = MsgBoxResult.Cancel Then
             Return "none"
         End If
-        Return tmpstr
+        Return ""
 L0:
         Return ""
     End Function
@@ -339,7 +331,6 @@ L0:
     Private Function Check_parameter() As Integer
         'check if the configuration parameters missing
         On Error GoTo L0
-        Dim showBrowse As Boolean = False
 
         Check_parameter = 0
         If txtSQLName.Text = "" Then txtSQLName.BackColor = Color.LightGreen
@@ -359,10 +350,9 @@ L0:
 
         If txtBackupFolder.Text = "" Then
             txtBackupFolder.BackColor = Color.LightGreen
-            showBrowse = True
         End If
         If txtCSVpath.Text = "" Then
-            txtCSVpath.BackColor = Color.LightGreen : showBrowse = True
+            txtCSVpath.BackColor = Color.LightGreen
         ElseIf My.Computer.FileSystem.DirectoryExists(txtCSVpath.Text) = False Then
         End If
         If txtBackupFolder.Text = "" Or txtCSVpath.Text = "" Then
