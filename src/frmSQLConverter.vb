@@ -338,11 +338,10 @@ ErrHandler:
     End Function
 
     ''' <summary>
-    ''' mIconType is cast to ToolTipIcon: 1 Info, 2 Warning, 3 Error. mIcontime is in milliseconds
-    ''' and Windows applies its own minimum display time, so the short values passed here still show
-    ''' the balloon. Errors are swallowed.
+    ''' mIcontime is in milliseconds and Windows applies its own minimum display time, so the short
+    ''' values passed here still show the balloon. Errors are swallowed.
     ''' </summary>
-    Public Sub Show_TaskIcon_message(ByRef mIcon As NotifyIcon, ByVal datamessages As String, ByVal mIconType As Integer, ByVal mIcontime As Integer)
+    Public Sub Show_TaskIcon_message(ByRef mIcon As NotifyIcon, ByVal datamessages As String, ByVal mIconType As ToolTipIcon, ByVal mIcontime As Integer)
         On Error GoTo ErrHandler
         mIcon.BalloonTipIcon = mIconType
         mIcon.BalloonTipText = datamessages
@@ -390,14 +389,14 @@ ErrHandler:
                 If mSQLWorker.Create_table(mSQL_setting.SQL_tablename, SQLTblCol) <> 1 Then
                     Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
                     n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-                    Show_TaskIcon_message(n_Icon, "  Failed to create SQL table (" & mSQLWorker.DBTablename & ").", 3, 10)
+                    Show_TaskIcon_message(n_Icon, "  Failed to create SQL table (" & mSQLWorker.DBTablename & ").", ToolTipIcon.Error, 10)
 
                     GoTo ExitSeq
                 End If
             Else
                 Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
                 n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-                Show_TaskIcon_message(n_Icon, "SQL table does not exist !", 3, 50)
+                Show_TaskIcon_message(n_Icon, "SQL table does not exist !", ToolTipIcon.Error, 50)
                 GoTo ExitSeq
             End If
         End If
@@ -407,13 +406,13 @@ ErrHandler:
         If Check_SQL_Table_Compatible(mSQL_setting.SQL_tablename, mSQL_setting.SQL_table_columns) <> 1 Then
             Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
             n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-            Show_TaskIcon_message(n_Icon, "SQL table column is different from the Privinor SQL configuration !", 3, 50)
+            Show_TaskIcon_message(n_Icon, "SQL table column is different from the Privinor SQL configuration !", ToolTipIcon.Error, 50)
         Else
 
             Change_Icon(Application.StartupPath & "\sql_conv.ico", n_Icon)
             n_Icon.Text = "Running - Privinor SQL " & mProductversion
             Beep()
-            Show_TaskIcon_message(n_Icon, "  Ready for Data Conversion...", 1, 10)
+            Show_TaskIcon_message(n_Icon, "  Ready for Data Conversion...", ToolTipIcon.Info, 10)
             'Enable start convert
             mStartConvert = True
         End If
@@ -507,13 +506,13 @@ ExitSeq:
                 ' A folder that can't be made (no such drive, no right) ends in the message below.
                 Try : Directory.CreateDirectory(mSQLWorker.Backup_directory) : Catch : End Try
                 If Directory.Exists(mSQLWorker.Backup_directory) = False Then
-                    Show_TaskIcon_message(n_Icon, "  Failed to create the CSV file backup folder...", 3, 10)
+                    Show_TaskIcon_message(n_Icon, "  Failed to create the CSV file backup folder...", ToolTipIcon.Error, 10)
                     mnuRestart.Enabled = True
                     GoTo ExitSeq
                 End If
             End If
         Else
-            Show_TaskIcon_message(n_Icon, "  Invalid CSV file backup folder...", 3, 10)
+            Show_TaskIcon_message(n_Icon, "  Invalid CSV file backup folder...", ToolTipIcon.Error, 10)
             mnuRestart.Enabled = True
             GoTo ExitSeq
         End If
@@ -567,7 +566,7 @@ ExitSeq:
                     If mSQLWorker.Test_DB_Connection() <> 1 Then
                         Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
                         n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-                        Show_TaskIcon_message(n_Icon, "  SQL Server Connection Failure (" & mSQLWorker.SQLServer & ")" & vbCrLf & vbCrLf & "Please check SQL server configuration and restart Privinor software after updating the configuration.", 2, 50)
+                        Show_TaskIcon_message(n_Icon, "  SQL Server Connection Failure (" & mSQLWorker.SQLServer & ")" & vbCrLf & vbCrLf & "Please check SQL server configuration and restart Privinor software after updating the configuration.", ToolTipIcon.Warning, 50)
                         mnuRestart.Enabled = True
                         GoTo ExitSeq
                     End If
@@ -575,7 +574,7 @@ ExitSeq:
             Else
                 Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
                 n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-                Show_TaskIcon_message(n_Icon, "  SQL database (" & mSQLWorker.DBName & ") does not exist...", 3, 50)
+                Show_TaskIcon_message(n_Icon, "  SQL database (" & mSQLWorker.DBName & ") does not exist...", ToolTipIcon.Error, 50)
                 mnuRestart.Enabled = True
                 GoTo ExitSeq
             End If
@@ -585,14 +584,14 @@ ExitSeq:
         If mSQLWorker.DBTablename = "" Then
             Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
             n_Icon.Text = "Offline - Privinor SQL " & mProductversion
-            Show_TaskIcon_message(n_Icon, "SQL table name is invalid, please check the SQL database configuration !", 3, 50)
+            Show_TaskIcon_message(n_Icon, "SQL table name is invalid, please check the SQL database configuration !", ToolTipIcon.Error, 50)
             mnuRestart.Enabled = True
             GoTo ExitSeq
         End If
 
         Change_Icon(Application.StartupPath & "\start.ico", n_Icon)
         n_Icon.Text = "Initializing SQL parameters - Privinor SQL " & mProductversion
-        Show_TaskIcon_message(n_Icon, " Initializing SQL parameters and check the database connection, please wait...", 1, 10)
+        Show_TaskIcon_message(n_Icon, " Initializing SQL parameters and check the database connection, please wait...", ToolTipIcon.Info, 10)
 
         ' Form_Load enables tmrChkCSV only when this flag is True, so reaching this line decides
         ' whether polling starts.
@@ -614,7 +613,7 @@ ExitSeq:
         On Error GoTo ErrHandler
 
         If Test_SQLTable_Exist() <> 1 Then
-            Show_TaskIcon_message(n_Icon, "SQL table does not exist !", 3, 50)
+            Show_TaskIcon_message(n_Icon, "SQL table does not exist !", ToolTipIcon.Error, 50)
             Return 2
         End If
 
@@ -829,18 +828,18 @@ ErrHandler:
         ' move and delete failures, 500 bad extension. Other codes show nothing.
         Select Case errID
             Case 100
-                Show_TaskIcon_message(n_Icon, "Failed to write CSV data into database...", 3, 50)
+                Show_TaskIcon_message(n_Icon, "Failed to write CSV data into database...", ToolTipIcon.Error, 50)
 
             Case 201
-                Show_TaskIcon_message(n_Icon, "CSV file's column name is different from current DB table..." & vbCrLf & "Filename: " & ErrorNote, 3, 50)
+                Show_TaskIcon_message(n_Icon, "CSV file's column name is different from current DB table..." & vbCrLf & "Filename: " & ErrorNote, ToolTipIcon.Error, 50)
             Case 300
-                Show_TaskIcon_message(n_Icon, "Backup option 1 - Failed to copy CSV file." & vbCrLf & "Filename: " & ErrorNote, 3, 50)
+                Show_TaskIcon_message(n_Icon, "Backup option 1 - Failed to copy CSV file." & vbCrLf & "Filename: " & ErrorNote, ToolTipIcon.Error, 50)
             Case 301
-                Show_TaskIcon_message(n_Icon, "Backup option 2 - Failed to move CSV file." & vbCrLf & "Filename: " & ErrorNote, 3, 50)
+                Show_TaskIcon_message(n_Icon, "Backup option 2 - Failed to move CSV file." & vbCrLf & "Filename: " & ErrorNote, ToolTipIcon.Error, 50)
             Case 302
-                Show_TaskIcon_message(n_Icon, "Backup option 3 - Failed to delete CSV file." & vbCrLf & "Filename: " & ErrorNote, 3, 50)
+                Show_TaskIcon_message(n_Icon, "Backup option 3 - Failed to delete CSV file." & vbCrLf & "Filename: " & ErrorNote, ToolTipIcon.Error, 50)
             Case 500
-                Show_TaskIcon_message(n_Icon, "Invalid file extension." & vbCrLf & "Filename: " & ErrorNote, 3, 50)
+                Show_TaskIcon_message(n_Icon, "Invalid file extension." & vbCrLf & "Filename: " & ErrorNote, ToolTipIcon.Error, 50)
         End Select
     End Sub
 
@@ -897,11 +896,11 @@ ErrHandler:
         If rstCode = 400 Then
             'restart completed
             mRestartSQLApp = 3
-            Show_TaskIcon_message(n_Icon, "Privinor engine restart completed...", 1, 10)
+            Show_TaskIcon_message(n_Icon, "Privinor engine restart completed...", ToolTipIcon.Info, 10)
         ElseIf rstCode = 0 Then
-            Show_TaskIcon_message(n_Icon, "Privinor engine restart failure...", 2, 10)
+            Show_TaskIcon_message(n_Icon, "Privinor engine restart failure...", ToolTipIcon.Warning, 10)
         ElseIf rstCode = -1 Then
-            Show_TaskIcon_message(n_Icon, "Privinor engine restart error...", 2, 10)
+            Show_TaskIcon_message(n_Icon, "Privinor engine restart error...", ToolTipIcon.Warning, 10)
         End If
     End Sub
 
@@ -926,7 +925,7 @@ ErrHandler:
 
             Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
             n_Icon.Text = "Stopped - SQL database connection failure."
-            Show_TaskIcon_message(n_Icon, "SQL database (" & mSQLWorker.DBName & ") connection failure !", 3, 10)
+            Show_TaskIcon_message(n_Icon, "SQL database (" & mSQLWorker.DBName & ") connection failure !", ToolTipIcon.Error, 10)
             Exit Sub
         End If
         'if new csv logfile is detected, do convert
@@ -934,7 +933,7 @@ ErrHandler:
         'Check directory
         If Directory.Exists(mSQLWorker.OPCLog_directory) = False Then Exit Sub
         'Check file
-        If Directory.GetFiles(mSQLWorker.OPCLog_directory).Length < 1 Then Exit Sub
+        If Directory.GetFiles(mSQLWorker.OPCLog_directory).Length < CSV_MIN_FILE Then Exit Sub
 
         'Start the SQL engine
         mStartConvert = False
@@ -951,7 +950,7 @@ ErrHandler:
         Exit Sub
 ErrHandler:
 
-        Show_TaskIcon_message(n_Icon, "Failed to start CSV data conversion !", 3, 10)
+        Show_TaskIcon_message(n_Icon, "Failed to start CSV data conversion !", ToolTipIcon.Error, 10)
 
     End Sub
 
@@ -967,11 +966,11 @@ ErrHandler:
         'Check directory
         If Directory.Exists(CSVpath) = False Then Return mStatus
         'Check file
-        If Directory.GetFiles(CSVpath).Length < 1 Then Return mStatus
+        If Directory.GetFiles(CSVpath).Length < CSV_MIN_FILE Then Return mStatus
 
         'Get files from csv directory
         For Each k As Object In Directory.GetFiles(CSVpath)
-            If Directory.GetFiles(CSVpath).Length < 1 Then Return mStatus
+            If Directory.GetFiles(CSVpath).Length < CSV_MIN_FILE Then Return mStatus
             If File.Exists(k.ToString) Then
                 'File exists !!! assume the first file holds the primary table header
                 mFilename = k.ToString
@@ -1276,7 +1275,7 @@ ErrHandler:
         End If
         mStartConvert = False
 
-        Show_TaskIcon_message(n_Icon, "The data conversion is stopped by user.", 2, 50)
+        Show_TaskIcon_message(n_Icon, "The data conversion is stopped by user.", ToolTipIcon.Warning, 50)
 
         Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
         n_Icon.Text = "Stopped - Privinor SQL " & mProductversion
@@ -1304,7 +1303,7 @@ ErrHandler:
         mStartConvert = True
 
 
-        Show_TaskIcon_message(n_Icon, "The data conversion is started by user.", 2, 50)
+        Show_TaskIcon_message(n_Icon, "The data conversion is started by user.", ToolTipIcon.Warning, 50)
 
         Change_Icon(Application.StartupPath & "\SQL_conv.ico", n_Icon)
         n_Icon.Text = "Running - Privinor SQL " & mProductversion
@@ -1433,7 +1432,7 @@ ErrHandler:
         If mWarnType = 1 Then
             ' Type 1 stops conversion and enables Start again; type 2 only shows the usage share.
             mStartConvert = False
-            Show_TaskIcon_message(n_Icon, "The data conversion is stopped by License Detector." & vbCr & "Maximun SQL query allowed in LITE version is " & SQLTransactionMax & "." & vbCr & vbCr & "Upgrade LITE edition to FULL edition to enjoy the unlimited data query." & vbCr & vbCr & "Contact Brightline Software for more details.", 2, 50)
+            Show_TaskIcon_message(n_Icon, "The data conversion is stopped by License Detector." & vbCr & "Maximun SQL query allowed in LITE version is " & SQLTransactionMax & "." & vbCr & vbCr & "Upgrade LITE edition to FULL edition to enjoy the unlimited data query." & vbCr & vbCr & "Contact Brightline Software for more details.", ToolTipIcon.Warning, 50)
 
             Change_Icon(Application.StartupPath & "\stop.ico", n_Icon)
             n_Icon.Text = "Stopped - Privinor SQL " & mProductversion
@@ -1446,7 +1445,7 @@ ErrHandler:
             'Calculation of the max sql query in percentage
             Dim maxT As Long = (StatisticCount / SQLTransactionMax) * 100
 
-            Show_TaskIcon_message(n_Icon, "Warning: The data conversion has reached to " & maxT & "% usage...", 2, 50)
+            Show_TaskIcon_message(n_Icon, "Warning: The data conversion has reached to " & maxT & "% usage...", ToolTipIcon.Warning, 50)
 
         End If
 
@@ -1480,7 +1479,7 @@ ErrHandler:
 
     Private Sub mnuRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuRestart.Click
         If Restart_Privinor_engine() <> 1 Then
-            Show_TaskIcon_message(n_Icon, "Failed to restart Privinor SQL engine...", 2, 30)
+            Show_TaskIcon_message(n_Icon, "Failed to restart Privinor SQL engine...", ToolTipIcon.Warning, 30)
         End If
     End Sub
 

@@ -213,7 +213,7 @@ L0:
             frmSQLConverter.mnuUpgrade.Enabled = False
             frmSQLConverter.Change_Icon(Application.StartupPath & "\stop.ico", frmSQLConverter.n_Icon)
             frmSQLConverter.n_Icon.Text = "SQL server type error - RalsaLia " & mProductversion
-            MsgBox("Sorry, your RalsaLia Engine does not support MySQL database." & Chr(13) & Chr(13) & _
+            MsgBox("Sorry, your RalsaLia Engine does not support MySQL database." & vbCr & vbCr & _
                 "Please contact Contoso Software for assistance.", MsgBoxStyle.Information, "RalsaLia " & Application.ProductVersion)
         Else
             frmSQLConverter.mnuStart.Enabled = False
@@ -223,9 +223,9 @@ L0:
             frmSQLConverter.mnuUpgrade.Enabled = False
             frmSQLConverter.Change_Icon(Application.StartupPath & "\stop.ico", frmSQLConverter.n_Icon)
             frmSQLConverter.n_Icon.Text = "SQL server type error - RalsaLia " & mProductversion
-            MsgBox("Invalid SQL database type selected !" & Chr(13) & Chr(13) & _
-                    "Please choose supported SQL database type (in the Privinor's configuration window) : " & Chr(13) & Chr(13) & _
-                    "   * MS SQL." & Chr(13) & _
+            MsgBox("Invalid SQL database type selected !" & vbCr & vbCr & _
+                    "Please choose supported SQL database type (in the Privinor's configuration window) : " & vbCr & vbCr & _
+                    "   * MS SQL." & vbCr & _
                     "   * SQL Express.", MsgBoxStyle.Critical, "RalsaLia " & Application.ProductVersion)
         End If
     End Sub
@@ -454,7 +454,7 @@ L0:
             If mDBChange = c_sqlChange Or mDBChange = c_sqlauthChange Or mDBChange = c_opeChange Then
                 'settings were changed... need to restart SQL engine
                 If Start_reset_SQLApp_engine() <> 1 Then
-                    frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, " Failed to restart RalsaLia Engine...", 1, 10)
+                    frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, " Failed to restart RalsaLia Engine...", ToolTipIcon.Info, 10)
                 End If
             End If
         End If
@@ -477,7 +477,7 @@ L0:
                 "Do you to stop the current job ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "New database configuration activation")
         If Ans = MsgBoxResult.No Then
             frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, "The new database configuration will take effect after restarting Privinor.", _
-                3, 10)
+                ToolTipIcon.Error, 10)
             Return c_noRestart
         Else
             frmSQLConverter.mnuStart.Checked = False

@@ -25,7 +25,7 @@ Public Class frmTblWizard
 
         'chk SQL table columns
         If txtTableStr.Text = "" Then
-            MsgBox("The SQL table column is empty ! " & Chr(13) & vbLf & "SQL table column example: " & _
+            MsgBox("The SQL table column is empty ! " & vbCrLf & "SQL table column example: " & _
                    "Name, Address, Telephone", MsgBoxStyle.Exclamation, "Privinor SQL error")
             Exit Sub
         Else
@@ -44,16 +44,16 @@ Public Class frmTblWizard
         res_cnt = frmSQLConverter.Create_SQLTable()
 
         If res_cnt = 1 Then
-            frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, " SQL table has been created succesfully.", 1, 50)
+            frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, " SQL table has been created succesfully.", ToolTipIcon.Info, 50)
 
             frmSQLConverter.Change_Icon(Application.StartupPath & "\sql_conv.ico", frmSQLConverter.n_Icon)
             frmSQLConverter.n_Icon.Text = "Running - Privinor SQL " & Application.ProductVersion
 
             Beep()
 
-            frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, "  Waiting for CSV file...", 1, 50)
+            frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, "  Waiting for CSV file...", ToolTipIcon.Info, 50)
         Else
-            MsgBox("Failed to create SQL table : " & txtTablename.Text & Chr(13) & vbLf & Chr(13) & vbLf & _
+            MsgBox("Failed to create SQL table : " & txtTablename.Text & vbCrLf & vbCrLf & _
                    "Unable to start Privinor SQL engine now.", MsgBoxStyle.Critical, "Privinor SQL error")
             End
         End If
