@@ -46,7 +46,7 @@ Public Class XML_engine
             If xmlNode.LocalName.ToLower = NodeRead.ToLower And Not FoundtheNode = True Then
                 FoundtheNode = True
                 For Each xmlChildNode In xmlNode.ChildNodes
-                    mTag = xmlChildNode.Name.ToString.ToLower 'check if tagcol or not
+                    mTag = xmlChildNode.Name.ToLower 'check if tagcol or not
 
                     If mTag = "" Then
                         mResult = -3
@@ -225,7 +225,7 @@ Exit_Update_data:
 
         Using xmlWriter As XmlWriter = XmlWriter.Create(mXMLfile, xws)
             xmlWriter.WriteComment("Privinor SQL " & mProductversion)
-            xmlWriter.WriteComment("Created on " & DateString & " " & CStr(TimeOfDay()))
+            xmlWriter.WriteComment("Created on " & DateString & " " & TimeOfDay)
             xmlWriter.WriteComment("Developer website: http://www.vendor-site.example   Support email: support@vendor-site.example")
             xmlWriter.WriteComment("Copyright (C) 2008 by Example Software & Partner Associates.")
             ' The root stays empty. Every Insert function appends its section under it and needs
@@ -459,7 +459,7 @@ Exit_Insert_data:
             If CBool(ColDetails(ColElementLoop).Enable) = True Then
                 ' The tag number is the item's array index, so disabled items leave gaps, as in
                 ' ColTag0 followed by ColTag2.
-                xmlColTag = xmlDoc.CreateElement("ColTag" & CStr(ColElementLoop))
+                xmlColTag = xmlDoc.CreateElement("ColTag" & ColElementLoop)
                 xmlColname = xmlDoc.CreateElement("Name")
                 xmlColDataType = xmlDoc.CreateElement("DataType")
                 xmlColAllowNulls = xmlDoc.CreateElement("AllowNulls")

@@ -969,11 +969,11 @@ ErrHandler:
         If Directory.GetFiles(CSVpath).Length < CSV_MIN_FILE Then Return mStatus
 
         'Get files from csv directory
-        For Each k As Object In Directory.GetFiles(CSVpath)
+        For Each k As String In Directory.GetFiles(CSVpath)
             If Directory.GetFiles(CSVpath).Length < CSV_MIN_FILE Then Return mStatus
-            If File.Exists(k.ToString) Then
+            If File.Exists(k) Then
                 'File exists !!! assume the first file holds the primary table header
-                mFilename = k.ToString
+                mFilename = k
                 Exit For
             End If
         Next
