@@ -215,7 +215,6 @@ Exit_Update_data:
         On Error GoTo Exit_Create_xml
 
         Dim xws As XmlWriterSettings = New XmlWriterSettings() 'create XML structure
-        Dim mResult As Integer = 0 'default value
 
         xws.Indent = True
         xws.NewLineOnAttributes = True

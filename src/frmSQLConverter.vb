@@ -429,7 +429,6 @@ ExitSeq:
     ''' False, so Form_Load leaves tmrChkCSV off.
     ''' </summary>
     Public Sub StartMain()
-        Dim k_Status As Integer = 0
         ' LicTimer is a System.Timers.Timer with no SynchronizingObject, so OnEvent_LicTimer runs
         ' on a thread-pool thread and must not touch controls.
         AddHandler LicTimer.Elapsed, AddressOf OnEvent_LicTimer
@@ -733,7 +732,6 @@ ErrHandler:
 
         Dim k_status As Integer = 0
         Dim mColTbl() As String
-        Dim mSQLState As String
         Dim mTblSQLState As String
         Dim k As String
         Dim flagCol As Boolean = False
