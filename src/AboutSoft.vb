@@ -29,13 +29,13 @@ L0:
    Public Sub OnEvent_LicTimer()
       If EditionType = eSQLEditionTypes.sqletFree Then
          lblSQLTrans.Visible = True
-         lblSQLTrans.Text = "Max usage: " & SQLTransMax & "."
+         lblSQLTrans.Text = "Max usage: " & SQLTransMAX & "."
          lblSQLUsage.Visible = True
          ' Displayed usage is capped at the limit, e.g. max 50 with usage 57 shows 50.
-         If SQLUsageNow < SQLTransMax Then
+         If SQLUsageNow < SQLTransMAX Then
             lblSQLUsage.Text = "Current usage: " & SQLUsageNow & "."
          Else
-            lblSQLUsage.Text = "Current usage: " & SQLTransMax & "."
+            lblSQLUsage.Text = "Current usage: " & SQLTransMAX & "."
          End If
          lblEdition.Text = "LITE edition"
          lblEdition.ForeColor = Color.Black
