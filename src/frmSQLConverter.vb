@@ -623,7 +623,7 @@ ErrHandler:
 
     'Sep-ed by "," each table cololumn, ending by ")"
     Private Function GetTableColumn(ByVal mColStr As String, ByRef mColName() As String) As Integer
-        Dim mCommaLoc() As String
+        Dim mColParts() As String
         Dim mTagPos As Integer = 0
         Dim k_status As Integer = 0
 
@@ -633,14 +633,14 @@ ErrHandler:
         End If
 
         'Earse end bracket (if any)
-        mCommaLoc = mColStr.Split(","c)
-        While mTagPos < mCommaLoc.Length
-            If mCommaLoc(mTagPos).ToLower = "values" Then
-                mCommaLoc(mTagPos) = Mid(mCommaLoc(mTagPos), 1, Len(mCommaLoc(mTagPos)) - 1)
+        mColParts = mColStr.Split(","c)
+        While mTagPos < mColParts.Length
+            If mColParts(mTagPos).ToLower = "values" Then
+                mColParts(mTagPos) = Mid(mColParts(mTagPos), 1, Len(mColParts(mTagPos)) - 1)
             End If
             mTagPos = mTagPos + 1
         End While
-        mColName = mCommaLoc
+        mColName = mColParts
 
         k_status = 1
         Return k_status

@@ -15,7 +15,7 @@ Public Class frmTblWizard
     End Sub
 
     Private Sub cmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOK.Click
-        Dim res_cnt As Integer = 0
+        Dim res_status As Integer = 0
 
         'chk tablename
         If txtTablename.Text = "" Then
@@ -41,9 +41,9 @@ Public Class frmTblWizard
 
         ' Create_SQLTable must return exactly 1 for success; any other value is a failure and ends
         ' the application.
-        res_cnt = frmSQLConverter.Create_SQLTable()
+        res_status = frmSQLConverter.Create_SQLTable()
 
-        If res_cnt = 1 Then
+        If res_status = 1 Then
             frmSQLConverter.Show_TaskIcon_message(frmSQLConverter.n_Icon, " SQL table has been created succesfully.", ToolTipIcon.Info, 50)
 
             frmSQLConverter.Change_Icon(Application.StartupPath & "\sql_conv.ico", frmSQLConverter.n_Icon)
